@@ -1,0 +1,20 @@
+Public Class PixelTests
+    <Fact>
+    Sub ProgramPaintsTwoRedPixelsAndEndsOnOk()
+        For y = 20 To 22
+            SetPixles(Nothing, 20, y, &H102030)
+        Next
+        Dim app = Process.Start("mono", GetType(mWinMain).Assembly.Location)
+        Process.Start("xdotool", "search --sync --name Ausgabe-Box windowfocus --sync key Return").WaitForExit(30000)
+        Assert.True(app.WaitForExit(30000))
+        Assert.Equal(0, app.ExitCode)
+        Assert.Equal({255, &H102030, 255}, {GetPixles(Nothing, 20, 20), GetPixles(Nothing, 20, 21), GetPixles(Nothing, 20, 22)})
+    End Sub
+
+    <Fact>
+    Sub PixelReadsBackAndOffScreenIsInvalid()
+        SetPixles(Nothing, 30, 30, &H123456)
+        Assert.Equal(&H123456, GetPixles(Nothing, 30, 30))
+        Assert.Equal(-1, GetPixles(Nothing, -1, 30))
+    End Sub
+End Class
