@@ -5,8 +5,11 @@ Public Class PixelTests
             SetPixles(Nothing, 20, y, &H102030)
         Next
         Dim app = Process.Start("mono", GetType(mWinMain).Assembly.Location)
-        Process.Start("xdotool", "search --sync --name Ausgabe-Box windowfocus --sync key Return").WaitForExit(30000)
-        Assert.True(app.WaitForExit(30000))
+        For i = 1 To 30 ' a key pressed before the box takes focus is lost: press again
+            Process.Start("xdotool", "search --onlyvisible --name Ausgabe-Box windowfocus key Return").WaitForExit()
+            If app.WaitForExit(1000) Then Exit For
+        Next
+        Assert.True(app.HasExited)
         Assert.Equal(0, app.ExitCode)
         Assert.Equal({255, &H102030, 255}, {GetPixles(Nothing, 20, 20), GetPixles(Nothing, 20, 21), GetPixles(Nothing, 20, 22)})
     End Sub
