@@ -46,9 +46,9 @@ Public Module mWinMain
         ' Nothing becomes a zero handle, so GetDC returns the whole screen's DC and 20/20 are
         ' screen coordinates. RGB(255, 0, 0) gives 255, with red in the low byte.
         SetPixles(Nothing, 20, 20, RGB(255, 0, 0)) 'zeichnet ein Pixel rot
-        Dim index As Integer = GetPixles(Nothing, 20, 20)  'liest ein Pixel aus
+        Dim color As Integer = GetPixles(Nothing, 20, 20)  'liest ein Pixel aus
         ' Row 22 leaves row 21 untouched between the two dots.
-        SetPixles(Nothing, 20, 22, index)  'zeichnet ein anderes Pixel
+        SetPixles(Nothing, 20, 22, color)  'zeichnet ein anderes Pixel
         MsgBox("Es wurde ein Pixel gemalt, ausgelsen, und noch mal gemalt !!!", , "Ausgabe-Box")
     End Sub
 
