@@ -26,10 +26,8 @@ int SetPixel(intptr_t hdc, int x, int y, int crColor) {
 }
 
 int GetPixel(intptr_t hdc, int x, int y) {
-    Window root; int wx, wy; unsigned w, h, border, depth;
-    if (!XGetGeometry(d, hdc, &root, &wx, &wy, &w, &h, &border, &depth) || x < 0 || y < 0 || x >= w || y >= h) return -1;
     XImage *image = XGetImage(d, hdc, x, y, 1, 1, AllPlanes, ZPixmap);
-    if (!image) return -1;
+    if (!image) return -1; /* off the drawable: X refuses the read */
     int c = turn(XGetPixel(image, 0, 0));
     XDestroyImage(image);
     return c;
